@@ -41,7 +41,7 @@ start() {
     fi
     [ -f "$run/nginx.pid" ] && kill -0 "$(cat "$run/nginx.pid")" 2>/dev/null || nginx -p "$run/" -c "$top/nginx.conf"
     for _ in $(seq 60); do
-        curl -s -o /dev/null http://127.0.0.1:8080/SignIn.aspx && break
+        curl -sf -o /dev/null http://127.0.0.1:8080/SignIn.aspx && break
         sleep 1
     done
     echo "Open http://127.0.0.1:8080/Collection/UserCollection.aspx (sign in as CASHIER)"

@@ -603,6 +603,7 @@ Public Class Collection_UserCollection
         Dim dt As New DataTable
         userColDTO.COL_DUCSLNO = Request.QueryString("Slno").Trim
         dt = userColBll.GetUserDailyCollectionDetails(userColDTO)
+        dt.Columns.Add("CMC_SLNO")
         rptCollection.DataSource = dt
         rptCollection.DataBind()
 
@@ -848,6 +849,20 @@ Public Class Collection_UserCollection
 
         Catch ex As Exception
 
+            Return Nothing
+        End Try
+    End Function
+
+    <WebMethod(EnableSession:=True)> _
+    Public Shared Function GetUsers(ByVal name As String) As Dictionary(Of String, String)
+        Try
+            Dim users As New Dictionary(Of String, String)
+            Dim collectioBLL As New CollectionBLL
+            For Each row As DataRow In collectioBLL.GetHospitalUsers(HttpContext.Current.Session("HoCode"), name).Rows
+                users(row("us_code")) = row("us_name")
+            Next
+            Return users
+        Catch ex As Exception
             Return Nothing
         End Try
     End Function
