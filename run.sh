@@ -17,8 +17,8 @@ install() {
 }
 
 database() {
-    read -r version cluster _ <<<"$(pg_lsclusters -h | head -1)"
-    if ! pg_lsclusters -h | head -1 | grep -q online; then
+    read -r version cluster _ status _ <<<"$(pg_lsclusters -h | head -1)"
+    if [[ $status != online* ]]; then
         pg_ctlcluster "$version" "$cluster" start && touch "$run/pg-started"
     fi
     psql_admin() { su postgres -c "psql -q -v ON_ERROR_STOP=1 $*"; }

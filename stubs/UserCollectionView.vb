@@ -1,6 +1,5 @@
 ' Stand-in for the wider application's list of user collections, which Search opens: the collections
 ' of a date range (today by default), each linked to UserCollection.aspx?Slno=... with the DtlReq it was given.
-Imports System.Globalization
 Imports System.Text
 Imports Cylaza.Mediware.CAS.Core
 Imports Cylaza.Mediware.CAS.Domain
@@ -15,9 +14,10 @@ Public Class UserCollectionView
     End Property
 
     Public Sub ProcessRequest(ByVal context As HttpContext) Implements IHttpHandler.ProcessRequest
+        Dim genFun As New GenFunction
         Dim fromDate, toDate As Date
-        If Not Date.TryParseExact(context.Request("From"), "yyyy-MM-dd", CultureInfo.InvariantCulture, DateTimeStyles.None, fromDate) Then fromDate = Date.Today
-        If Not Date.TryParseExact(context.Request("To"), "yyyy-MM-dd", CultureInfo.InvariantCulture, DateTimeStyles.None, toDate) Then toDate = Date.Today
+        If Not genFun.ConvertToDate(context.Request("From"), fromDate, "yyyy-MM-dd") Then fromDate = Date.Today
+        If Not genFun.ConvertToDate(context.Request("To"), toDate, "yyyy-MM-dd") Then toDate = Date.Today
         Dim dto As New UserCollectionDto With {.COL_FDATE = fromDate, .COL_TDATE = toDate}
         Dim dtlReq As String = HttpUtility.UrlEncode(If(context.Request("DtlReq"), ""))
         Dim html As New StringBuilder("<!DOCTYPE html><html><head><title>User Collections</title></head><body><form method=""get"">")
