@@ -348,50 +348,55 @@ Public Class Collection_UserCollection
             ctrl = Nothing
         Else
             Try
-                For cnt As Integer = 0 To rptCollection.Items.Count - 1
-                    userCollDto.COL_USER = CType(rptCollection.Items(cnt).FindControl("hdnUserCode"), HtmlInputHidden).Value.Trim
-                    dateFlowDeatisl = CType(rptCollection.Items(cnt).FindControl("hdnDate"), HtmlInputHidden).Value.Trim
-                    collDate = Nothing
-                    If CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim = "" Then
-                        If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy hh:mm:ss tt") Then
-                            _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
-                            Exit Sub
+                hdnPrintSlno.Value = ""
+                Using scope As New Transactions.TransactionScope
+                    For cnt As Integer = 0 To rptCollection.Items.Count - 1
+                        userCollDto.COL_USER = CType(rptCollection.Items(cnt).FindControl("hdnUserCode"), HtmlInputHidden).Value.Trim
+                        dateFlowDeatisl = CType(rptCollection.Items(cnt).FindControl("hdnDate"), HtmlInputHidden).Value.Trim
+                        collDate = Nothing
+                        If CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim = "" Then
+                            If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy hh:mm:ss tt") Then
+                                _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
+                                Exit Sub
+                            End If
+                            userCollDto.COL_AMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnAmount"), HtmlInputHidden).Value.Trim)
+                            userCollDto.COL_REMARKS = CType(rptCollection.Items(cnt).FindControl("hdnRemarks"), HtmlInputHidden).Value.Trim.Replace("'", "")
+                        Else
+                            If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy") Then
+                                _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
+                                Exit Sub
+                            End If
+                            userCollDto.COL_AMT = Val(CType(rptCollection.Items(cnt).FindControl("txtItemAmount"), HtmlInputText).Value.Trim)
+                            userCollDto.COL_REMARKS = CType(rptCollection.Items(cnt).FindControl("txtItemRemarks"), HtmlTextArea).Value.Trim.Replace("'", "")
                         End If
-                        userCollDto.COL_AMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnAmount"), HtmlInputHidden).Value.Trim)
-                        userCollDto.COL_REMARKS = CType(rptCollection.Items(cnt).FindControl("hdnRemarks"), HtmlInputHidden).Value.Trim.Replace("'", "")
-                    Else
-                        If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy") Then
-                            _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
-                            Exit Sub
+                        If userCollDto.COL_AMT > 0 Then
+
+                            userCollDto.COL_DUCSLNO = hdnDUS_SLNO.Value.Trim
+                            userCollDto.COL_DATE = collDate
+                            userCollDto.COL_MHCODE = CType(Session("HoCode"), String)
+                            userCollDto.COL_USCODE = Session("UserCode").ToString()
+                            userCollDto.COL_FINYEAR = settingsBll.GetFinancialYear(DateTime.Now.Date)
+                            userCollDto.COL_YEAR = userCollDto.COL_DATE.Year
+                            userCollDto.COL_DOCNO = txtDocNO.Value.Trim
+                            userCollDto.COL_BEFORE = hdnBefore.Value.Trim
+                            currvalue = "Date :" & dateFlowDeatisl & ": Amount : " & userCollDto.COL_AMT
+                            userCollDto.COL_AFTER = currvalue
+                            userCollDto.CMC_SLNO = CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim
+                            userCollDto.COL_ACTAMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnActAmt"), HtmlInputHidden).Value.Trim)
+                            sValue = userCollBll.InsertUserCollectionDetails(userCollDto, detlRequired)
+
+                            cashCloseBll.UpdateVerification(Session("UserCode"), CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim, "Y", Session("HoCode"))
+
+
+                            If hdnPrintSlno.Value <> "" Then
+                                hdnPrintSlno.Value = hdnPrintSlno.Value & ","
+                            End If
+                            hdnPrintSlno.Value = hdnPrintSlno.Value & sValue
                         End If
-                        userCollDto.COL_AMT = Val(CType(rptCollection.Items(cnt).FindControl("txtItemAmount"), HtmlInputText).Value.Trim)
-                        userCollDto.COL_REMARKS = CType(rptCollection.Items(cnt).FindControl("txtItemRemarks"), HtmlTextArea).Value.Trim.Replace("'", "")
-                    End If
-                    If userCollDto.COL_AMT > 0 Then
 
-                        userCollDto.COL_DUCSLNO = hdnDUS_SLNO.Value.Trim
-                        userCollDto.COL_DATE = collDate
-                        userCollDto.COL_MHCODE = CType(Session("HoCode"), String)
-                        userCollDto.COL_USCODE = Session("UserCode").ToString()
-                        userCollDto.COL_FINYEAR = settingsBll.GetFinancialYear(DateTime.Now.Date)
-                        userCollDto.COL_YEAR = userCollDto.COL_DATE.Year
-                        userCollDto.COL_DOCNO = txtDocNO.Value.Trim
-                        userCollDto.COL_BEFORE = hdnBefore.Value.Trim
-                        userCollDto.COL_AFTER = currvalue
-                        userCollDto.CMC_SLNO = CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim
-                        userCollDto.COL_ACTAMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnActAmt"), HtmlInputHidden).Value.Trim)
-                        sValue = userCollBll.InsertUserCollectionDetails(userCollDto, detlRequired)
-
-                        cashCloseBll.UpdateVerification(Session("UserCode"), CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim, "Y", Session("HoCode"))
-
-
-                        If hdnPrintSlno.Value <> "" Then
-                            hdnPrintSlno.Value = hdnPrintSlno.Value & ","
-                        End If
-                        hdnPrintSlno.Value = hdnPrintSlno.Value & sValue
-                    End If
-
-                Next
+                    Next
+                    scope.Complete()
+                End Using
                 If hdnPrintSlno.Value.Length = 0 Then
                     _genfun.RunScript(Me, "ShowError('Warning','No Data to save');", False)
                 Else
@@ -408,6 +413,7 @@ Public Class Collection_UserCollection
 
 
                 _genfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+                _genfun.RunScript(Me, "ShowError('Warning','Saving Failed..');", False)
 
             End Try
         End If
@@ -898,7 +904,7 @@ Public Class Collection_UserCollection
 
             Return Format(totalDue, "0.00")
         Catch ex As Exception
-            Return "0.00"
+            Return Nothing
         End Try
     End Function
 

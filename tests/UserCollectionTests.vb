@@ -115,7 +115,11 @@ Public Class UserCollectionTests
         Assert.Contains("ShowError('Info','Data Saved Successfully..');", b.Html)
         Assert.Contains("UserMsgBox('Do you want to print ?','Print Confirmation')", b.Html)
         Assert.Equal(docNo + 1, CInt(b.Value("txtDocNO")))
-        b.Open(Page & "?Slno=" & b.Value("hdnPrintSlno"))
+        Dim slno As String = b.Value("hdnPrintSlno")
+        AddRow(b, Midnight, "CLERK2", "Meena Counter", "20")
+        b.Post("btSave", "Save [Alt+S]")
+        Assert.Equal((CInt(slno) + 1).ToString(), b.Value("hdnPrintSlno"))
+        b.Open(Page & "?Slno=" & slno)
         Assert.Equal("410.00", b.Value("hdnAmount"))
         Assert.Equal(docNo.ToString(), b.Value("txtDocNO"))
     End Sub
@@ -167,12 +171,14 @@ Public Class UserCollectionTests
         Dim slno As String = SaveEntry(b, "CLERK1", "Ravi Counter", "500")
         b.Open(Page & "?Slno=" & slno)
         b.Post("rptCollection$ctl01$DietListingimgEdit.x", "1", "rptCollection$ctl01$DietListingimgEdit.y", "1")
-        AddRow(b, Nothing, "CLERK1", "Ravi Counter", "550", "recounted")
+        AddRow(b, Nothing, "CLERK1", "Ravi Counter", "550", "recounted &notes")
         b.Post("btSave", "Save [Alt+S]")
         Assert.Contains("ShowError('Info','Data Saved Successfully..');", b.Html)
         Assert.Equal(550D, CDec(Scalar("SELECT col_amt FROM user_collection WHERE col_slno = " & slno)))
-        Assert.Equal("recounted", Scalar("SELECT col_remarks FROM user_collection WHERE col_slno = " & slno))
+        Assert.Equal("recounted &notes", Scalar("SELECT col_remarks FROM user_collection WHERE col_slno = " & slno))
         Assert.Equal("Date :" & Midnight & ": Amount : 500.00", Scalar("SELECT col_before FROM user_collection WHERE col_slno = " & slno))
+        b.Open(Page & "?Slno=" & slno)
+        Assert.Contains(">recounted &amp;notes</textarea>", b.Html)
     End Sub
 
     <Fact>
@@ -214,13 +220,17 @@ Public Class UserCollectionTests
 
     <Fact>
     Public Sub TheCashCloseLoadsUntilItsCollectionIsSaved()
+        Scalar("INSERT INTO cash_close (cmc_mhcode, cmc_uscode, cmc_date, cdn_cash) VALUES ('H1', 'CLERK1', current_date, 40)")
         Dim b As Browser = Browser.SignedIn("CASHIER")
         b.Open(Page & "?DtlReq=T")
         Dim loadCashClose() As String = {"rptCollection$ctl01$txtTo", Today, "rptCollection$ctl01$hdnUserCode", "CLERK1", "__EVENTTARGET", "btnGetCashClose"}
         b.Post(loadCashClose)
         Assert.Equal("1500.00", b.Value("hdnActAmt"))
         Assert.Equal("1", b.Value("hdnCmcSlno"))
-        b.Post("rptCollection$ctl01$txtItemAmount", "1490", "rptCollection$ctl01$txtItemRemarks", "short by 10", "btSave", "Save [Alt+S]")
+        b.Post("rptCollection$ctl01$txtItemAmount", "1490", "rptCollection$ctl02$txtItemAmount", "4000000000000", "btSave", "Save [Alt+S]")
+        Assert.Contains("ShowError('Warning','Saving Failed..');", b.Html)
+        Assert.Equal("N", Scalar("SELECT cmc_verified FROM cash_close WHERE cmc_slno = 1"))
+        b.Post("rptCollection$ctl01$txtItemAmount", "1490", "rptCollection$ctl01$txtItemRemarks", "short by 10", "rptCollection$ctl02$txtItemAmount", "40", "btSave", "Save [Alt+S]")
         Assert.Contains("ShowError('Info','Data Saved Successfully..');", b.Html)
         Assert.Equal("Y", Scalar("SELECT cmc_verified FROM cash_close WHERE cmc_slno = 1"))
         b.Open(Page & "?DtlReq=T")

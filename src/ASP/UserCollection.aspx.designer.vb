@@ -256,7 +256,7 @@ Namespace ASP
         Public Sub __DataBind__control13(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim target As System.Web.UI.DataBoundLiteralControl = CType(sender, System.Web.UI.DataBoundLiteralControl)
             Dim Container As System.Web.UI.WebControls.RepeaterItem = CType(target.BindingContainer, System.Web.UI.WebControls.RepeaterItem)
-            target.SetDataBoundString(0, System.Convert.ToString(Container.DataItem("REMARKS"), System.Globalization.CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(Container.DataItem("REMARKS"), System.Globalization.CultureInfo.CurrentCulture)))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
