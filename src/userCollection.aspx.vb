@@ -116,7 +116,7 @@ Public Class Collection_UserCollection
     End Sub
 
     Protected Sub rptCollection_ItemCommand(source As Object, e As System.Web.UI.WebControls.RepeaterCommandEventArgs) Handles rptCollection.ItemCommand
-        Dim amount As Integer = 0
+        Dim slno As Integer = 0
         Dim cnt As Integer = 0
         Dim newdt As New DataTable()
         Dim dRow As DataRow
@@ -247,7 +247,7 @@ Public Class Collection_UserCollection
                 dRow("ACT_AMOUNT") = If(CType(ctrl.FindControl("txtColAmt"), HtmlInputText).Value.Trim.Length = 0, 0, CType(ctrl.FindControl("txtColAmt"), HtmlInputText).Value)
                 dRow("REMARKS") = CType(ctrl.FindControl("txtRemarks"), HtmlTextArea).Value
                 dRow("CMC_SLNO") = ""
-                amount = dRow("SLNO")
+                slno = dRow("SLNO")
                 newdt.Rows.Add(dRow)
 
                 rptCollection.DataSource = newdt
@@ -337,7 +337,7 @@ Public Class Collection_UserCollection
         Dim collDate As Date
         Dim sValue As String = ""
         Dim cashCloseBll As New CashCloseBLL
-        Dim dateFlowDeatisl As String
+        Dim collDateText As String
         If rptCollection.Items.Count <= 0 Then
             _genfun.RunScript(Me, "ShowError('Warning','Please add user details..');", False)
             Dim ctrl As Control = rptCollection.Controls(rptCollection.Controls.Count - 1).Controls(0)
@@ -352,17 +352,17 @@ Public Class Collection_UserCollection
                 Using scope As New Transactions.TransactionScope
                     For cnt As Integer = 0 To rptCollection.Items.Count - 1
                         userCollDto.COL_USER = CType(rptCollection.Items(cnt).FindControl("hdnUserCode"), HtmlInputHidden).Value.Trim
-                        dateFlowDeatisl = CType(rptCollection.Items(cnt).FindControl("hdnDate"), HtmlInputHidden).Value.Trim
+                        collDateText = CType(rptCollection.Items(cnt).FindControl("hdnDate"), HtmlInputHidden).Value.Trim
                         collDate = Nothing
                         If CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim = "" Then
-                            If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy hh:mm:ss tt") Then
+                            If Not _genfun.ConvertToDate(collDateText, collDate, "dd/MM/yyyy hh:mm:ss tt") Then
                                 _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
                                 Exit Sub
                             End If
                             userCollDto.COL_AMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnAmount"), HtmlInputHidden).Value.Trim)
                             userCollDto.COL_REMARKS = CType(rptCollection.Items(cnt).FindControl("hdnRemarks"), HtmlInputHidden).Value.Trim.Replace("'", "")
                         Else
-                            If Not _genfun.ConvertToDate(dateFlowDeatisl, collDate, "dd/MM/yyyy") Then
+                            If Not _genfun.ConvertToDate(collDateText, collDate, "dd/MM/yyyy") Then
                                 _genfun.RunScript(Me, "ShowError('Warning','Invalid Date ');", True)
                                 Exit Sub
                             End If
@@ -379,7 +379,7 @@ Public Class Collection_UserCollection
                             userCollDto.COL_YEAR = userCollDto.COL_DATE.Year
                             userCollDto.COL_DOCNO = txtDocNO.Value.Trim
                             userCollDto.COL_BEFORE = hdnBefore.Value.Trim
-                            currvalue = "Date :" & dateFlowDeatisl & ": Amount : " & userCollDto.COL_AMT
+                            currvalue = "Date :" & collDateText & ": Amount : " & userCollDto.COL_AMT
                             userCollDto.COL_AFTER = currvalue
                             userCollDto.CMC_SLNO = CType(rptCollection.Items(cnt).FindControl("hdnCmcSlno"), HtmlInputHidden).Value.Trim
                             userCollDto.COL_ACTAMT = Val(CType(rptCollection.Items(cnt).FindControl("hdnActAmt"), HtmlInputHidden).Value.Trim)
